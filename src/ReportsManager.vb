@@ -45,7 +45,7 @@ Public Class ReportsManager
 
         ' LocalCn is built only here, and the sync and save handlers reuse it, so they depend on
         ' LoadReports having run first.
-        LocalCn = "Provider=SQLOLEDB.1;Password=<password>;Persist Security Info=True;User ID=sa;Initial Catalog=" & DBName & ";Data Source= " & ServerIP
+        LocalCn = "Provider=SQLOLEDB.1;Password=YOUR_SA_PASSWORD;Persist Security Info=True;User ID=sa;Initial Catalog=" & DBName & ";Data Source= " & ServerIP
         Dim Rs As Recordset = New Recordset
 
         With Rs
@@ -106,7 +106,7 @@ ErrHandler:
         End If
         RsOnline = New Recordset
         With RsOnline
-            .Open(Sql, "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = <password>;Initial Catalog=CONTROLLER;Data Source=sql.controller.example,1090", CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            .Open(Sql, "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = YOUR_CONTROLLER_PASSWORD;Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             If .BOF And .EOF Then
                 .Close()
                 RsOnline = Nothing
