@@ -11,7 +11,7 @@ Public Class FrmMain
         CboDataBase.Items.Clear()
         Dim BDName As String
         Dim StrConnect As String = _
-            "Provider=SQLOLEDB.1;Password=YOUR_SA_PASSWORD;Persist Security Info=True;User ID=sa;Initial Catalog=Master;Data Source=" & TxtIP.Text
+            "Provider=SQLOLEDB.1;Password=" & ConfigurationManager.AppSettings("SaPassword") & ";Persist Security Info=True;User ID=sa;Initial Catalog=Master;Data Source=" & TxtIP.Text
         Dim RST As New ADODB.Recordset
         RST.Open("Select * from sysdatabases where name not in ('Master','TempDB','Model','MSDB')", StrConnect, _
                  ADODB.CursorTypeEnum.adOpenUnspecified, ADODB.LockTypeEnum.adLockUnspecified)
@@ -49,7 +49,7 @@ Err2:
         Connection = CreateObject("ADODB.RECORDSET")
         Connection.Open("select " & IIf(OptMaster.Checked = True, "[Master]", "[POS]") & _
                         "from [BIN] As FileBin ", _
-                        "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = YOUR_CONTROLLER_PASSWORD;Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", _
+                        "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = " & ConfigurationManager.AppSettings("ControllerPassword") & ";Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", _
                         ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
         Dim Stream As ADODB.Stream
         Stream = CreateObject("ADODB.Stream")
@@ -65,6 +65,8 @@ Err2:
         CmdLastVersion.Enabled = True
         Exit Sub
 Err1:
+        If Not Stream Is Nothing AndAlso Stream.State = ADODB.ObjectStateEnum.adStateOpen Then Stream.Close()
+        If Not Connection Is Nothing AndAlso Connection.State = ADODB.ObjectStateEnum.adStateOpen Then Connection.Close()
         MsgBox(Err.Description & vbNewLine & "Download update failed.", MsgBoxStyle.Critical)
         CmdLastVersion.Enabled = True
     End Sub
@@ -91,7 +93,7 @@ Err1:
         On Error GoTo Err1
         Dim RST As New ADODB.Recordset
         Dim StrConnect As String = _
-            "Provider=SQLOLEDB.1;Password=YOUR_SA_PASSWORD;Persist Security Info=True;User ID=sa;Initial Catalog=" & StrDbName & ";Data Source= " & Trim(TxtIP.Text)
+            "Provider=SQLOLEDB.1;Password=" & ConfigurationManager.AppSettings("SaPassword") & ";Persist Security Info=True;User ID=sa;Initial Catalog=" & StrDbName & ";Data Source= " & Trim(TxtIP.Text)
         If OptMaster.Checked Then
             RST.Open("Select top 1 * from PostStk", StrConnect, ADODB.CursorTypeEnum.adOpenUnspecified, ADODB.LockTypeEnum.adLockUnspecified)
             RST.Close()
@@ -131,7 +133,7 @@ Err1:
             .CursorLocation = CursorLocationEnum.adUseClient
             .LockType = LockTypeEnum.adLockBatchOptimistic
             .Open("Select * from  " & ScriptTableName & " ORDER BY ID", _
-                  "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = YOUR_CONTROLLER_PASSWORD;Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", _
+                  "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = " & ConfigurationManager.AppSettings("ControllerPassword") & ";Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", _
                   ADODB.CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
             .ActiveConnection = Nothing 'To avoid transaction in disconnected mode
         End With
@@ -151,17 +153,17 @@ Err1:
             PB.Minimum = 0
             PB.Maximum = RST_Updates.RecordCount
             PB.Value = 0
-            .Open("Provider=SQLOLEDB.1;Password=YOUR_SA_PASSWORD;Persist Security Info=True;User ID=sa;Initial Catalog=" & _
+            .Open("Provider=SQLOLEDB.1;Password=" & ConfigurationManager.AppSettings("SaPassword") & ";Persist Security Info=True;User ID=sa;Initial Catalog=" & _
                   CboDataBase.Text & ";Data Source= " & Trim(TxtIP.Text), "", "")
             BeginTrans = True
             Do While RST_Updates.EOF = False
                 .BeginTrans()
+                ExecuteFailed = True
                 LastSuccessfulScriptId = RST_Updates.Fields("ID").Value
                 ScriptCode = RST_Updates.Fields("Script").Value & vbNullString
                 If ScriptCode <> "" Then
                     .Execute(ScriptCode)
                 End If
-                ExecuteFailed = True
                 .CommitTrans()
                 ExecuteFailed = False
                 PB.Value = PB.Value + 1
@@ -183,6 +185,7 @@ Err2:
             If ExecuteFailed Then
                 Conn.RollbackTrans()
             End If
+            Conn.Close()
         End If
         Conn = Nothing
         MsgBox(ErrDesc, MsgBoxStyle.Critical)
@@ -243,7 +246,7 @@ Err2:
         Dim Conn As ADODB.Connection
         Conn = New ADODB.Connection
         With Conn
-            .Open("Provider=SQLOLEDB.1;Persist Security Info=False;User ID=sa;Password = YOUR_SA_PASSWORD;Initial Catalog=" & CboDataBase.Text & ";Data Source=" & TxtIP.Text)
+            .Open("Provider=SQLOLEDB.1;Persist Security Info=False;User ID=sa;Password = " & ConfigurationManager.AppSettings("SaPassword") & ";Initial Catalog=" & CboDataBase.Text & ";Data Source=" & TxtIP.Text)
             .Execute("ALTER DATABASE [" & CboDataBase.Text.Replace("]", "]]") & "] SET TRUSTWORTHY On")
 
             'Apagar o objecto criado

@@ -45,7 +45,7 @@ Public Class ReportsManager
 
         ' LocalCn is built only here, and the sync and save handlers reuse it, so they depend on
         ' LoadReports having run first.
-        LocalCn = "Provider=SQLOLEDB.1;Password=YOUR_SA_PASSWORD;Persist Security Info=True;User ID=sa;Initial Catalog=" & DBName & ";Data Source= " & ServerIP
+        LocalCn = "Provider=SQLOLEDB.1;Password=" & ConfigurationManager.AppSettings("SaPassword") & ";Persist Security Info=True;User ID=sa;Initial Catalog=" & DBName & ";Data Source= " & ServerIP
         Dim Rs As Recordset = New Recordset
 
         With Rs
@@ -106,7 +106,7 @@ ErrHandler:
         End If
         RsOnline = New Recordset
         With RsOnline
-            .Open(Sql, "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = YOUR_CONTROLLER_PASSWORD;Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            .Open(Sql, "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = " & ConfigurationManager.AppSettings("ControllerPassword") & ";Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             If .BOF And .EOF Then
                 .Close()
                 RsOnline = Nothing
@@ -125,10 +125,12 @@ ErrHandler:
         With RsOnline
             .MoveFirst()
             While Not .EOF
-                ' Find searches forward from the current row, so rewind first. MoveFirst is
-                ' skipped on an empty table, where it would fail.
-                If Not (Rs.BOF And Rs.EOF) Then Rs.MoveFirst()
-                Rs.Find("Name = '" & .Fields("Name").Value & "'")
+                ' Find searches forward from the current row, so rewind first. MoveFirst and Find
+                ' are skipped on an empty table, where they would fail.
+                If Not (Rs.BOF And Rs.EOF) Then
+                    Rs.MoveFirst()
+                    Rs.Find("Name = '" & Replace(.Fields("Name").Value, "'", "''") & "'")
+                End If
                 ' Find leaves EOF when no name matches, so a new row is added. A matching row has
                 ' its Data overwritten.
                 If Rs.EOF Then

@@ -57,6 +57,15 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub SyncronizeAllFillsAnEmptyListWithAnyName()
+        SetReports("DemoMaster")
+        SetReportMap({"Sales", 0, "DemoMaster"}, {"Owner's", 0, "DemoMaster"})
+        Assert.Equal({"Owner's", "Sales"}, SyncronizeAll("Master", "DemoMaster"))
+        Assert.Equal({"Are you sure ?", "Request Complete."}, Messages)
+        Assert.Equal({"Owner's=Owner's new", "Sales=Sales new"}, Reports("DemoMaster"))
+    End Sub
+
+    <Fact>
     Public Sub UpdateThisReportOnlineWritesThatReportAlone()
         SetReports("DemoMaster", "Sales", "Stock")
         SetReportMap({"Sales", 0, "DemoMaster"}, {"Stock", 0, "DemoMaster"})

@@ -17,4 +17,11 @@ Public Class StartTests
         THE_MASTER_DB_ONLINE_UPDATE.My.MyProject.Application.Run(New String() {})
         Assert.NotNull(Shown)
     End Sub
+
+    <Fact>
+    Public Sub ProgramHoldsNoPassword()
+        Dim Program As String = Text.Encoding.GetEncoding(28591).GetString(IO.File.ReadAllBytes(GetType(FrmMain).Assembly.Location)).Replace(vbNullChar, "")
+        Assert.DoesNotContain("YOUR_SA_PASSWORD", Program)
+        Assert.DoesNotContain("YOUR_CONTROLLER_PASSWORD", Program)
+    End Sub
 End Class

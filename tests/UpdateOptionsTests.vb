@@ -54,6 +54,7 @@ Public Class UpdateOptionsTests
             Assert.Equal(Messages(1) & vbNewLine & "RecordID : 2", Messages(0))
         End Using
         Assert.Equal({1}, Sql("DemoPOS", "select n from applied").Cast(Of Integer))
+        Assert.Empty(Sql("DemoPOS", "select state from pg_stat_activity where datname = current_database() and state like 'idle in transaction%'"))
     End Sub
 
     <Fact>

@@ -27,7 +27,9 @@ Public Class Connection
         Trans = Nothing
     End Sub
 
+    ' Refuses while a transaction is open, as ADO does.
     Public Sub Close()
+        If Trans IsNot Nothing Then Throw New InvalidOperationException("Connection object cannot be explicitly closed while in a transaction.")
         Cn.Close()
     End Sub
 End Class

@@ -26,3 +26,8 @@ End Enum
 Public Enum AffectEnum
     adAffectAll = 3
 End Enum
+
+Public Enum ObjectStateEnum
+    adStateClosed = 0
+    adStateOpen = 1
+End Enum

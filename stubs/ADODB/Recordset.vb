@@ -53,11 +53,15 @@ Public Class Recordset
         Position += 1
     End Sub
 
-    ' "Column = 'value'": searches forward from the current row, leaving EOF when nothing matches.
+    ' "Column = 'value'", a quote in the value doubled: searches forward from the current row, which
+    ' must exist, leaving EOF when nothing matches.
     Public Sub Find(ByVal Criteria As String)
+        If EOF Then Throw New InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.")
         Dim Parts() As String = Criteria.Split(New Char() {"="c}, 2)
         Dim Wanted As String = Parts(1).Trim
-        Wanted = Wanted.Substring(1, Wanted.Length - 2).Replace("''", "'")
+        Wanted = Wanted.Substring(1, Wanted.Length - 2)
+        If Wanted.Replace("''", "").Contains("'") Then Throw New ArgumentException("Arguments are of the wrong type, are out of acceptable range, or are in conflict with one another.")
+        Wanted = Wanted.Replace("''", "'")
         While Not EOF AndAlso Table.Rows(Position)(Parts(0).Trim).ToString <> Wanted
             Position += 1
         End While
@@ -79,6 +83,12 @@ Public Class Recordset
     Public Sub Close()
         Table = Nothing
     End Sub
+
+    Public ReadOnly Property State As ObjectStateEnum
+        Get
+            Return If(Table Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+        End Get
+    End Property
 End Class
 
 ' A field of a Recordset's current row; Null reads as DBNull.

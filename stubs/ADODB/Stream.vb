@@ -23,4 +23,10 @@ Public Class Stream
     Public Sub Close()
         Buffer = Nothing
     End Sub
+
+    Public ReadOnly Property State As ObjectStateEnum
+        Get
+            Return If(Buffer Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+        End Get
+    End Property
 End Class
