@@ -45,28 +45,28 @@ Err2:
     Private Sub DownloadLastVersion()
         On Error GoTo Err1
         Dim Dest As String = Application.StartupPath & "\" & IIf(OptMaster.Checked = True, "THE_MASTER_Last_Version.ZIP", "POS_Last_Version.ZIP")
-        Dim Connection As ADODB.Recordset
-        Connection = CreateObject("ADODB.RECORDSET")
-        Connection.Open("select " & IIf(OptMaster.Checked = True, "[Master]", "[POS]") & _
-                        "from [BIN] As FileBin ", _
-                        "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = " & ConfigurationManager.AppSettings("ControllerPassword") & ";Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", _
-                        ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        Dim RST As ADODB.Recordset
+        RST = CreateObject("ADODB.RECORDSET")
+        RST.Open("select " & IIf(OptMaster.Checked = True, "[Master]", "[POS]") & _
+                 "from [BIN] As FileBin ", _
+                 "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=belbenix;Password = " & ConfigurationManager.AppSettings("ControllerPassword") & ";Initial Catalog=CONTROLLER;Data Source=sqlserver.example,1090", _
+                 ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
         Dim Stream As ADODB.Stream
         Stream = CreateObject("ADODB.Stream")
         Stream.Type = ADODB.StreamTypeEnum.adTypeBinary
         Stream.Open()
-        Stream.Write(Connection.Fields(0).Value)
+        Stream.Write(RST.Fields(0).Value)
         Stream.SaveToFile(Dest, ADODB.SaveOptionsEnum.adSaveCreateOverWrite)
         Stream.Close()
-        Connection.Close()
-        Connection = Nothing
+        RST.Close()
+        RST = Nothing
         MsgBox("Last version downloadded sucessfully to:" & vbNewLine & Dest, MsgBoxStyle.Information + MsgBoxStyle.SystemModal)
         Shell("Explorer.exe /select,""" & Dest & """", vbNormalFocus)
         CmdLastVersion.Enabled = True
         Exit Sub
 Err1:
         If Not Stream Is Nothing AndAlso Stream.State = ADODB.ObjectStateEnum.adStateOpen Then Stream.Close()
-        If Not Connection Is Nothing AndAlso Connection.State = ADODB.ObjectStateEnum.adStateOpen Then Connection.Close()
+        If Not RST Is Nothing AndAlso RST.State = ADODB.ObjectStateEnum.adStateOpen Then RST.Close()
         MsgBox(Err.Description & vbNewLine & "Download update failed.", MsgBoxStyle.Critical)
         CmdLastVersion.Enabled = True
     End Sub
