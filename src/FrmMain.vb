@@ -126,7 +126,7 @@ Err1:
         End If
         PB.Minimum = 0
         PB.Value = 0
-        Dim LastSuccessfulScriptId As Long
+        Dim CurrentScriptId As Long
         Dim RST_Updates As ADODB.Recordset
         RST_Updates = New ADODB.Recordset
         With RST_Updates
@@ -159,7 +159,7 @@ Err1:
             Do While RST_Updates.EOF = False
                 .BeginTrans()
                 ExecuteFailed = True
-                LastSuccessfulScriptId = RST_Updates.Fields("ID").Value
+                CurrentScriptId = RST_Updates.Fields("ID").Value
                 ScriptCode = RST_Updates.Fields("Script").Value & vbNullString
                 If ScriptCode <> "" Then
                     .Execute(ScriptCode)
@@ -179,7 +179,7 @@ Err1:
         Exit Sub
 Err2:
         Dim ErrDesc As String = Err.Description
-        MsgBox(ErrDesc & vbNewLine & "RecordID : " & LastSuccessfulScriptId, MsgBoxStyle.Exclamation)
+        MsgBox(ErrDesc & vbNewLine & "RecordID : " & CurrentScriptId, MsgBoxStyle.Exclamation)
         RST_Updates = Nothing
         If BeginTrans Then
             If ExecuteFailed Then
