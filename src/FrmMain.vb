@@ -147,7 +147,7 @@ Err1:
         End If
         Dim Conn As ADODB.Connection
         Conn = New ADODB.Connection
-        Dim BeginTrans As Boolean
+        Dim ConnOpened As Boolean
         Dim ExecuteFailed As Boolean
         With Conn
             PB.Minimum = 0
@@ -155,7 +155,7 @@ Err1:
             PB.Value = 0
             .Open("Provider=SQLOLEDB.1;Password=" & ConfigurationManager.AppSettings("SaPassword") & ";Persist Security Info=True;User ID=sa;Initial Catalog=" & _
                   CboDataBase.Text & ";Data Source= " & Trim(TxtIP.Text), "", "")
-            BeginTrans = True
+            ConnOpened = True
             Do While RST_Updates.EOF = False
                 .BeginTrans()
                 ExecuteFailed = True
@@ -181,7 +181,7 @@ Err2:
         Dim ErrDesc As String = Err.Description
         MsgBox(ErrDesc & vbNewLine & "RecordID : " & CurrentScriptId, MsgBoxStyle.Exclamation)
         RST_Updates = Nothing
-        If BeginTrans Then
+        If ConnOpened Then
             If ExecuteFailed Then
                 Conn.RollbackTrans()
             End If
