@@ -80,22 +80,22 @@ ErrHandler:
         ' A POS database matches the online rows by the head-office name stored in its Config
         ' table. Other database types match by their own DBName.
         If DBType = "POS" Then
-            Dim rs3 As Recordset = New Recordset
-            Dim offname As String
-            rs3.Open("Select HeadOffice_DB_Name from Config ", LocalCn)
+            Dim RsConfig As Recordset = New Recordset
+            Dim HeadOfficeDBName As String
+            RsConfig.Open("Select HeadOffice_DB_Name from Config ", LocalCn)
             ' Appending "" turns a Null field into an empty string, so the check below also
             ' catches an unset name.
-            offname = rs3.Fields("HeadOffice_DB_Name").Value & ""
-            rs3.Close()
-            rs3 = Nothing
-            If offname = "" Then
+            HeadOfficeDBName = RsConfig.Fields("HeadOffice_DB_Name").Value & ""
+            RsConfig.Close()
+            RsConfig = Nothing
+            If HeadOfficeDBName = "" Then
                 MsgBox("Head Office DB Name Not Set.", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
             If RptFileName = "" Then
-                Sql = "Select * from VwFullReportMap Where IsPOSReport = 1 AND CompanyName = '" & Replace(offname, "'", "''") & "'"
+                Sql = "Select * from VwFullReportMap Where IsPOSReport = 1 AND CompanyName = '" & Replace(HeadOfficeDBName, "'", "''") & "'"
             Else
-                Sql = "Select * from VwFullReportMap Where IsPOSReport = 1 AND CompanyName = '" & Replace(offname, "'", "''") & "' AND Name = '" & Replace(RptFileName, "'", "''") & "'"
+                Sql = "Select * from VwFullReportMap Where IsPOSReport = 1 AND CompanyName = '" & Replace(HeadOfficeDBName, "'", "''") & "' AND Name = '" & Replace(RptFileName, "'", "''") & "'"
             End If
         Else
             If RptFileName = "" Then
