@@ -189,10 +189,9 @@ ErrHandler:
         ' Path stays empty when the dialog is cancelled.
         If Path = "" Then Exit Sub
 
-        Dim Cn As String = LocalCn
         Dim Rs As Recordset = New Recordset
 
-        Rs.Open("Select * From Reports Where ID = " & ID, Cn)
+        Rs.Open("Select * From Reports Where ID = " & ID, LocalCn)
         Dim RptStream As New Stream
         ' Binary mode writes the Data bytes to the file unchanged.
         RptStream.Type = StreamTypeEnum.adTypeBinary
