@@ -116,10 +116,10 @@ Err1:
     Private Sub FrmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then End
     End Sub
-    Private Sub DoUpdate(ByVal Flag As String)
+    Private Sub DoUpdate(ByVal DBType As String)
         On Error GoTo Err2
         Dim ScriptCode, ScriptTableName As String
-        If Flag = "POS" Then
+        If DBType = "POS" Then
             ScriptTableName = "POSScript"
         Else
             ScriptTableName = "MasterScript"
